@@ -82,6 +82,34 @@ Public Module UI
                           End Sub, "Form")
     End Sub
 
+    ''' <summary>Runs the body with a new empty folder as the working folder, where cset.kjm lives.</summary>
+    Public Sub InNewFolder(ByVal body As Action)
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        Dim saved = Directory.GetCurrentDirectory()
+        Directory.SetCurrentDirectory(folder)
+        Try
+            body()
+        Finally
+            Directory.SetCurrentDirectory(saved)
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>Connect, and Okay in the settings dialog with these values; returns the server window.</summary>
+    Public Function Connect(ByVal main As IRCPaint.Form1, ByVal port As Integer, ByVal nick As String, ByVal ident As Boolean) As IRCPaint.cmdLog
+        WhenOpen(Of IRCPaint.formSettings)(Sub(s)
+                                               s.txtNickname.Text = nick
+                                               s.txtUsername.Text = nick & "user"
+                                               s.txtServer.Text = "127.0.0.1"
+                                               s.txtPort.Text = port.ToString()
+                                               s.CheckBoxIdent.Checked = ident
+                                               s.butOkay.PerformClick()
+                                           End Sub)
+        main.MainMenu1.MenuItems(0).PerformClick()
+        Return OpenForm(Of IRCPaint.cmdLog)()
+    End Function
+
     Public Function OpenForm(Of T As Form)(Optional ByVal caption As String = Nothing) As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) caption Is Nothing OrElse f.Text = caption)
     End Function
@@ -195,16 +223,7 @@ Public Class Session
 
     Public Sub New(Optional ByVal nick As String = "me", Optional ByVal ident As Boolean = False)
         Main.Show()
-        UI.WhenOpen(Of IRCPaint.formSettings)(Sub(s)
-                                                  s.txtNickname.Text = nick
-                                                  s.txtUsername.Text = nick & "user"
-                                                  s.txtServer.Text = "127.0.0.1"
-                                                  s.txtPort.Text = Server.Port.ToString()
-                                                  s.CheckBoxIdent.Checked = ident
-                                                  s.butOkay.PerformClick()
-                                              End Sub)
-        Main.MainMenu1.MenuItems(0).PerformClick()
-        Log = UI.OpenForm(Of IRCPaint.cmdLog)()
+        Log = UI.Connect(Main, Server.Port, nick, ident)
         Server.WaitLine("USER")
     End Sub
 

@@ -19,42 +19,35 @@ Public Class JobTests
 
     <Fact>
     Public Sub Settings_LoadsSavesClearsAndCancelDoesNotConnect()
-        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(folder)
-        Dim saved = Directory.GetCurrentDirectory()
-        Directory.SetCurrentDirectory(folder)
-        Try
-            File.WriteAllLines("cset.kjm", {"nick1", "user1", "irc.example", "6668", "about me", "1"})
-            UI.Run(Sub()
-                       Dim main As New Form1
-                       main.Show()
-                       Dim message As String = Nothing
-                       UI.WhenOpen(Of formSettings)(
-                           Sub(s)
-                               Assert.Equal({"nick1", "user1", "irc.example", "6668", "about me"}, {s.txtNickname.Text, s.txtUsername.Text, s.txtServer.Text, s.txtPort.Text, s.txtPersonal.Text})
-                               Assert.True(s.CheckBoxIdent.Checked)
-                               s.txtNickname.Text = "nick2"
-                               s.CheckBoxIdent.Checked = False
-                               UI.WhenOpen(Of Form)(Sub(box)
-                                                        message = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
-                                                        box.Close()
-                                                    End Sub, "MessageBoxForm")
-                               s.butSave.PerformClick()
-                               s.ButClearAll.PerformClick()
-                               Assert.Equal("", s.txtNickname.Text & s.txtUsername.Text & s.txtServer.Text & s.txtPort.Text & s.txtPersonal.Text)
-                               Assert.False(s.CheckBoxIdent.Checked)
-                               s.butCancel.PerformClick()
-                           End Sub)
-                       main.MainMenu1.MenuItems(0).PerformClick()
-                       Assert.Equal("Settings saved.", message)
-                       Assert.Null(UI.OpenForm(Of cmdLog)())
-                       Assert.True(main.MainMenu1.MenuItems(0).Enabled)
-                   End Sub)
-            Assert.Equal({"nick2", "user1", "irc.example", "6668", "about me", "0"}, File.ReadAllLines("cset.kjm"))
-        Finally
-            Directory.SetCurrentDirectory(saved)
-            Directory.Delete(folder, True)
-        End Try
+        UI.InNewFolder(Sub()
+                       File.WriteAllLines("cset.kjm", {"nick1", "user1", "irc.example", "6668", "about me", "1"})
+                       UI.Run(Sub()
+                                  Dim main As New Form1
+                                  main.Show()
+                                  Dim message As String = Nothing
+                                  UI.WhenOpen(Of formSettings)(
+                                      Sub(s)
+                                          Assert.Equal({"nick1", "user1", "irc.example", "6668", "about me"}, {s.txtNickname.Text, s.txtUsername.Text, s.txtServer.Text, s.txtPort.Text, s.txtPersonal.Text})
+                                          Assert.True(s.CheckBoxIdent.Checked)
+                                          s.txtNickname.Text = "nick2"
+                                          s.CheckBoxIdent.Checked = False
+                                          UI.WhenOpen(Of Form)(Sub(box)
+                                                                   message = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)
+                                                                   box.Close()
+                                                               End Sub, "MessageBoxForm")
+                                          s.butSave.PerformClick()
+                                          s.ButClearAll.PerformClick()
+                                          Assert.Equal("", s.txtNickname.Text & s.txtUsername.Text & s.txtServer.Text & s.txtPort.Text & s.txtPersonal.Text)
+                                          Assert.False(s.CheckBoxIdent.Checked)
+                                          s.butCancel.PerformClick()
+                                      End Sub)
+                                  main.MainMenu1.MenuItems(0).PerformClick()
+                                  Assert.Equal("Settings saved.", message)
+                                  Assert.Null(UI.OpenForm(Of cmdLog)())
+                                  Assert.True(main.MainMenu1.MenuItems(0).Enabled)
+                              End Sub)
+                       Assert.Equal({"nick2", "user1", "irc.example", "6668", "about me", "0"}, File.ReadAllLines("cset.kjm"))
+                       End Sub)
     End Sub
 
     <Fact>

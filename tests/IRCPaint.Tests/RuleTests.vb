@@ -27,42 +27,28 @@ Public Class ConnectionRuleTests
         UI.Run(Sub()
                    Dim main As New Form1
                    main.Show()
-                   UI.WhenOpen(Of formSettings)(Sub(d)
-                                                    d.txtServer.Text = "127.0.0.1"
-                                                    d.txtPort.Text = port.ToString()
-                                                    d.CheckBoxIdent.Checked = False
-                                                    d.butOkay.PerformClick()
-                                                End Sub)
-                   main.MainMenu1.MenuItems(0).PerformClick()
-                   Dim log = UI.OpenForm(Of cmdLog)()
+                   Dim log = UI.Connect(main, port, "me", False)
                    UI.WaitFor(Function() log.TextBox1.Text.Contains("Error: "), "the error")
                End Sub)
     End Sub
 
     <Fact>
     Public Sub SettingsFileWithoutIdentLine_TurnsIdentOn()
-        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(folder)
-        Dim saved = Directory.GetCurrentDirectory()
-        Directory.SetCurrentDirectory(folder)
-        Try
-            File.WriteAllLines("cset.kjm", {"nick1", "user1", "irc.example", "6668", "about me"})
-            UI.Run(Sub()
-                       Dim main As New Form1
-                       main.Show()
-                       Dim ident As Boolean
-                       UI.WhenOpen(Of formSettings)(Sub(d)
-                                                        ident = d.CheckBoxIdent.Checked
-                                                        d.Close()
-                                                    End Sub)
-                       main.MainMenu1.MenuItems(0).PerformClick()
-                       Assert.True(ident)
-                       Assert.Null(UI.OpenForm(Of cmdLog)())
-                   End Sub)
-        Finally
-            Directory.SetCurrentDirectory(saved)
-            Directory.Delete(folder, True)
-        End Try
+        UI.InNewFolder(Sub()
+                       File.WriteAllLines("cset.kjm", {"nick1", "user1", "irc.example", "6668", "about me"})
+                       UI.Run(Sub()
+                                  Dim main As New Form1
+                                  main.Show()
+                                  Dim ident As Boolean
+                                  UI.WhenOpen(Of formSettings)(Sub(d)
+                                                                   ident = d.CheckBoxIdent.Checked
+                                                                   d.Close()
+                                                               End Sub)
+                                  main.MainMenu1.MenuItems(0).PerformClick()
+                                  Assert.True(ident)
+                                  Assert.Null(UI.OpenForm(Of cmdLog)())
+                              End Sub)
+                       End Sub)
     End Sub
 
     <Fact>
