@@ -149,6 +149,25 @@ Public Class ChannelRuleTests
     End Sub
 
     <Fact>
+    Public Sub TwentiethInk_TrimsTheChatToItsSecondHalf()
+        UI.Run(Sub()
+                   Using s As New Session("me")
+                       Dim ch = s.Join("#c")
+                       s.Expect(":bob!b@host PRIVMSG #c :first words", ch.txtChat, "first words")
+                       UI.Drag(ch.InkPicture1, New Point(5, 5), New Point(40, 30))
+                       Dim ink = ch.InkToXML()
+                       For id = 1 To 20
+                           s.Server.Say(":bob!b@host PRIVMSG #c :<%INK " & id)
+                           s.Server.Say(":bob!b@host PRIVMSG #c :%INK " & id & " " & ink)
+                           s.Server.Say(":bob!b@host PRIVMSG #c :%INK> " & id)
+                       Next
+                       UI.WaitFor(Function() Not ch.txtChat.Text.Contains("first words"), "the trim")
+                       Assert.DoesNotContain("corrupted", ch.txtChat.Text)
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ErrorReplies_GoToTheirChannelOrElseTheServerWindow()
         UI.Run(Sub()
                    Using s As New Session("me")
