@@ -3,7 +3,6 @@
 Public Class InkPicture
     Inherits PictureBox
 
-    Private ReadOnly attributes As New DrawingAttributes
     Private current As Stroke
     Private enabledForInk As Boolean = True
 
@@ -13,11 +12,7 @@ Public Class InkPicture
     Public Property EditingMode As InkOverlayEditingMode = InkOverlayEditingMode.Ink
 
     ''' <summary>The colour and width that the next stroke takes.</summary>
-    Public ReadOnly Property DefaultDrawingAttributes As DrawingAttributes
-        Get
-            Return attributes
-        End Get
-    End Property
+    Public ReadOnly Property DefaultDrawingAttributes As New DrawingAttributes
 
     Public Property InkEnabled As Boolean
         Get
@@ -33,7 +28,7 @@ Public Class InkPicture
         MyBase.OnMouseDown(e)
         If Not enabledForInk OrElse e.Button <> MouseButtons.Left Then Return
         If EditingMode = InkOverlayEditingMode.Ink Then
-            current = New Stroke(attributes.Clone())
+            current = New Stroke(DefaultDrawingAttributes.Clone())
             current.Points.Add(e.Location)
             Ink.Strokes.Add(current)
             Invalidate()
