@@ -861,6 +861,7 @@ Public Class cmdLog
 
         ElseIf sCmd(0) = "/nick" Then
 
+            sNickname = sCmd(1)
             sToSend = Mid(strInput, 2)
             wsClient.SendData(wsClient.StringToBytes(sToSend & vbCrLf))
             AT(sToSend & vbCrLf)
@@ -1135,9 +1136,14 @@ Public Class cmdLog
 
         Console.WriteLine("Waiting for a connection....")
 
-        tcpListener.Start()
+        Try
+            tcpListener.Start()
+        Catch e As Exception
+            AT(vbCrLf & "*** Identd Error: " & e.ToString & vbCrLf)
+            Exit Sub
+        End Try
 
-        Dim tcpClient As System.Net.Sockets.TcpClient
+        Dim tcpClient As System.Net.Sockets.TcpClient = Nothing
         Dim networkStream As System.Net.Sockets.NetworkStream
         Dim clientData() As [Byte]
         Dim strClientData As String
@@ -1183,6 +1189,7 @@ Public Class cmdLog
             Catch e As Exception
 
                 AT(vbCrLf & "*** Identd Error: " & e.ToString & vbCrLf)
+                If tcpClient IsNot Nothing Then tcpClient.Close()
 
             End Try
 

@@ -100,6 +100,15 @@ Public Class JobTests
                        Assert.Equal("6193, 23 : USERID : UNIX : meuser", answer)
                        UI.WaitFor(Function() s.Log.TextBox1.Text.Contains("Received identd request : 6193, 23"), "the ident line")
                    End Using
+                   'Port 113 taken: the error is shown and the program goes on.
+                   Dim holder As New TcpListener(Net.IPAddress.Any, 113)
+                   holder.Start()
+                   Using s As New Session("me", ident:=True)
+                       UI.WaitFor(Function() s.Log.TextBox1.Text.Contains("Identd Error"), "the ident error")
+                       s.Server.Say("PING :alive")
+                       s.Server.WaitLine("PONG :alive")
+                   End Using
+                   holder.Stop()
                End Sub)
     End Sub
 
@@ -123,6 +132,10 @@ Public Class JobTests
                        s.Server.WaitLine("PRIVMSG bob :" & Chr(1) & "ACTION waves" & Chr(1))
                        s.Type("/topic #c")
                        Assert.Contains("*** Insufficient parameters.  Format: /topic <#channel> <new topic>", s.Log.TextBox1.Text)
+                       s.Type("/nick newme")
+                       s.Server.WaitLine("nick newme")
+                       s.Server.Say(":carl!c@host PRIVMSG newme :hi")
+                       UI.WaitFor(Function() UI.OpenForm(Of formPrivMsg)("carl") IsNot Nothing, "a private window for the new nick")
                    End Using
                End Sub)
     End Sub
