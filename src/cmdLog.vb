@@ -32,7 +32,7 @@ Public Class cmdLog
 
     Public bIdentEnabled As Boolean = True
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub cmdLog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         txtSend.Focus()
 
@@ -51,7 +51,7 @@ Public Class cmdLog
 
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub cmdLog_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
 
         TextBox1.Width = Me.Width - 10
         TextBox1.Height = Me.Height - txtSend.Height - 40
@@ -111,7 +111,7 @@ Public Class cmdLog
 
         Dim sFrom As String, sCommand As String, sTo As String
 
-        Dim strData As String, sTemp As String, sTemp2 As String
+        Dim strData As String, sTemp As String, sQuitNick As String
 
         'Warning error significant enough to display:
         '465:   :You are banned from this server
@@ -173,9 +173,9 @@ Public Class cmdLog
                 ElseIf sCommand = "332" Then
 
                     'Topic.
-                    Dim CH8 As Form = modGlobal.FindFormByText(sArray(3))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(3))
 
-                    If CH8 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
                         If Mid(sArray(4), 1, 1) = ":" Then
                             sArray(4) = Mid(sArray(4), 2)
@@ -191,25 +191,25 @@ Public Class cmdLog
                             sResponse = Mid(sResponse, 1, Len(sResponse) - 1)
                         End If
 
-                        Dim frmCh8 As formChannel = CH8
+                        Dim frmChannel As formChannel = frmFound
 
-                        frmCh8.sTopic = sResponse
-                        frmCh8.Text = frmCh8.sChannel & " (" & frmCh8.sModes & ") " & frmCh8.sTopic
+                        frmChannel.sTopic = sResponse
+                        frmChannel.Text = frmChannel.sChannel & " (" & frmChannel.sModes & ") " & frmChannel.sTopic
 
                     End If
 
                 ElseIf sCommand = "TOPIC" Then
-                    Dim CH9 As Form = modGlobal.FindFormByText(sArray(2))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(2))
 
-                    If CH9 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
                         If Mid(sResponse, 1, 1) = ":" Then
                             sResponse = Mid(sResponse, 2)
                         End If
 
-                        Dim frmCh9 As formChannel = CH9
-                        frmCh9.sTopic = sResponse
-                        frmCh9.Text = frmCh9.sChannel & " (" & frmCh9.sModes & ") " & frmCh9.sTopic
+                        Dim frmChannel As formChannel = frmFound
+                        frmChannel.sTopic = sResponse
+                        frmChannel.Text = frmChannel.sChannel & " (" & frmChannel.sModes & ") " & frmChannel.sTopic
 
                     Else
 
@@ -219,17 +219,17 @@ Public Class cmdLog
 
                 ElseIf sCommand = "MODE" Then
 
-                    Dim CH10 As Form = modGlobal.FindFormByText(sArray(2))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(2))
 
                     If Mid(sArray(0), 1, 1) = ":" Then
                         sArray(0) = Mid(sArray(0), 2)
                     End If
 
-                    If CH10 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
-                        Dim frmCh10 As formChannel = CH10
+                        Dim frmChannel As formChannel = frmFound
 
-                        frmCh10.PutUpText("*** " & sArray(0) & " changed mode on " & sTo & " to " & sResponse & vbCrLf, Color.Blue)
+                        frmChannel.PutUpText("*** " & sArray(0) & " changed mode on " & sTo & " to " & sResponse & vbCrLf, Color.Blue)
 
                     Else
 
@@ -242,12 +242,12 @@ Public Class cmdLog
 
                 ElseIf sCommand = "PART" Then
 
-                    Dim CH7 As Form = modGlobal.FindFormByText(sArray(2))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(2))
 
-                    If CH7 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
-                        Dim frmCh7 As formChannel = CH7
-                        frmCh7.PutUpText("*** " & sArray(0) & " has left " & sArray(2) & vbCrLf, Color.Red)
+                        Dim frmChannel As formChannel = frmFound
+                        frmChannel.PutUpText("*** " & sArray(0) & " has left " & sArray(2) & vbCrLf, Color.Red)
 
                     Else
 
@@ -268,12 +268,12 @@ Public Class cmdLog
                         sTo = Mid(sTo, 1, Len(sTo) - 1)
                     End If
 
-                    Dim CH6 As Form = modGlobal.FindFormByText(sTo)
+                    Dim frmFound As Form = modGlobal.FindFormByText(sTo)
 
-                    If CH6 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
-                        Dim frmCh6 As formChannel = CH6
-                        frmCh6.PutUpText("*** " & sArray(0) & " has joined " & sTo & vbCrLf, Color.Red)
+                        Dim frmChannel As formChannel = frmFound
+                        frmChannel.PutUpText("*** " & sArray(0) & " has joined " & sTo & vbCrLf, Color.Red)
 
                     Else
 
@@ -285,7 +285,7 @@ Public Class cmdLog
 
                 ElseIf sCommand = "QUIT" Then
 
-                    sTemp2 = GetNickName(sArray(0))
+                    sQuitNick = GetNickName(sArray(0))
 
                     sResponse = ""
                     For iNumberOfParts = 2 To UBound(sArray)
@@ -308,7 +308,7 @@ Public Class cmdLog
                                     sTemp = Mid(sN, 2)
                                 End If
 
-                                If sTemp = sTemp2 Then
+                                If sTemp = sQuitNick Then
                                     frmQuit.listNicks.Items.Remove(sN)
                                     frmQuit.PutUpText("*** " & sTemp & " has quit." & vbCrLf, Color.Red)
                                     Exit For
@@ -323,13 +323,13 @@ Public Class cmdLog
                     AT("*** " & sArray(0) & " Has Quit (" & sResponse & ")" & vbCrLf)
 
                 ElseIf sCommand = "353" Then
-                    Dim CH6 As Form = modGlobal.FindFormByText(sArray(4))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(4))
 
-                    If CH6 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
-                        Dim frmCh6 As formChannel = CH6
+                        Dim frmChannel As formChannel = frmFound
 
-                        frmCh6.listNicks.Items.Clear()
+                        frmChannel.listNicks.Items.Clear()
 
                         For iNumberOfParts = 5 To UBound(sArray)
                             If Mid(sArray(iNumberOfParts), 1, 1) = ":" Then
@@ -342,7 +342,7 @@ Public Class cmdLog
                                     sArray(iNumberOfParts) = Mid(sArray(iNumberOfParts), 1, Len(sArray(iNumberOfParts)) - 1)
                                 End If
 
-                                frmCh6.listNicks.Items.Add(sArray(iNumberOfParts))
+                                frmChannel.listNicks.Items.Add(sArray(iNumberOfParts))
 
                             End If
                         Next iNumberOfParts
@@ -351,12 +351,12 @@ Public Class cmdLog
 
                 ElseIf (sCommand = "471") Or (sCommand = "473") Or (sCommand = "474") Or (sCommand = "475") Or (sCommand = "465") Or (sCommand = "404") Or (sCommand = "367") Or (sCommand = "368") Or (sCommand = "482") Then
 
-                    Dim CH7 As Form = modGlobal.FindFormByText(sArray(3))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(3))
 
-                    If CH7 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
-                        Dim frmCh7 As formChannel = CH7
-                        frmCh7.PutUpText(sResponse & vbCrLf, Color.Blue)
+                        Dim frmChannel As formChannel = frmFound
+                        frmChannel.PutUpText(sResponse & vbCrLf, Color.Blue)
 
                     Else
 
@@ -384,14 +384,14 @@ Public Class cmdLog
                         sResponse = Mid(sResponse, 1, Len(sResponse) - 1)
                     End If
 
-                    Dim CH7 As Form = modGlobal.FindFormByText(sArray(3))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(3))
 
-                    If CH7 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
-                        Dim frmCh7 As formChannel = CH7
-                        frmCh7.sModes = sResponse
+                        Dim frmChannel As formChannel = frmFound
+                        frmChannel.sModes = sResponse
 
-                        frmCh7.Text = frmCh7.sChannel & " (" & frmCh7.sModes & ") " & frmCh7.sTopic
+                        frmChannel.Text = frmChannel.sChannel & " (" & frmChannel.sModes & ") " & frmChannel.sTopic
 
                     Else
 
@@ -401,13 +401,13 @@ Public Class cmdLog
 
                 ElseIf sCommand = "KICK" Then
 
-                    Dim CH11 As Form = modGlobal.FindFormByText(sArray(2))
+                    Dim frmFound As Form = modGlobal.FindFormByText(sArray(2))
 
-                    If CH11 IsNot Nothing Then
+                    If frmFound IsNot Nothing Then
 
-                        Dim frmCh11 As formChannel = CH11
+                        Dim frmChannel As formChannel = frmFound
 
-                        frmCh11.PutUpText("*** User " & sFrom & " Kicked " & sResponse & vbCrLf, Color.Red)
+                        frmChannel.PutUpText("*** User " & sFrom & " Kicked " & sResponse & vbCrLf, Color.Red)
 
                     Else
 
@@ -468,17 +468,17 @@ Public Class cmdLog
 
                                 sTemp = GetNickName(sArray(0))
 
-                                Dim Msg As Form = modGlobal.FindFormByText(sTemp)
+                                Dim frmFound As Form = modGlobal.FindFormByText(sTemp)
 
-                                If Msg IsNot Nothing Then
+                                If frmFound IsNot Nothing Then
 
-                                    Dim frmMsg As formPrivMsg = Msg
+                                    Dim frmMsg As formPrivMsg = frmFound
                                     PutUpText("<" & sTemp & "> " & sResponse & vbCrLf, frmMsg.TextBox1, Color.Black, False)
 
                                 Else
 
-                                    Dim frmPAutoNick As Form1 = Me.MdiParent
-                                    Dim frmPN As formPrivMsg = frmPAutoNick.CreatePrivMsgForm(sTemp)
+                                    Dim frmMain As Form1 = Me.MdiParent
+                                    Dim frmPN As formPrivMsg = frmMain.CreatePrivMsgForm(sTemp)
 
                                     frmPN.ParentFrm = Me
                                     frmPN.SendToBack()
@@ -491,11 +491,11 @@ Public Class cmdLog
 
                             sTemp = GetNickName(sArray(0))
 
-                            Dim frmCh7 As Form = modGlobal.FindFormByText(sTo)
+                            Dim frmFound As Form = modGlobal.FindFormByText(sTo)
 
-                            If frmCh7 IsNot Nothing Then
+                            If frmFound IsNot Nothing Then
 
-                                Dim frmCh As formChannel = frmCh7
+                                Dim frmCh As formChannel = frmFound
                                 PutUpText("<" & sTemp & "> " & sResponse & vbCrLf, frmCh.txtChat, Color.Black, False)
 
                             Else
@@ -601,9 +601,9 @@ Public Class cmdLog
         ElseIf sCmd(0) = "/msg" Then
 
             Dim strPrivMsg As String
-            Dim frmChx As formChannel
+            Dim frmChannel As formChannel
             Dim frmPm As formPrivMsg
-            Dim frmPAutoNick As Form1
+            Dim frmMain As Form1
             Dim frmPMNew As formPrivMsg
 
             strPrivMsg = ""
@@ -618,8 +618,8 @@ Public Class cmdLog
 
                 If Mid(sCmd(1), 1, 1) = "#" Then
 
-                    frmChx = frmCh
-                    frmChx.PutUpText("<" & sNickname & "> " & strPrivMsg & vbCrLf, Color.Blue)
+                    frmChannel = frmCh
+                    frmChannel.PutUpText("<" & sNickname & "> " & strPrivMsg & vbCrLf, Color.Blue)
 
                 Else
 
@@ -630,9 +630,9 @@ Public Class cmdLog
 
             Else
 
-                frmPAutoNick = Me.MdiParent
+                frmMain = Me.MdiParent
 
-                frmPMNew = frmPAutoNick.CreatePrivMsgForm(sCmd(1))
+                frmPMNew = frmMain.CreatePrivMsgForm(sCmd(1))
                 frmPMNew.Show()
 
                 frmPMNew.ParentFrm = Me
@@ -655,9 +655,9 @@ Public Class cmdLog
         ElseIf sCmd(0) = "/describe" Then
 
             Dim strPrivMsg As String
-            Dim frmChx As formChannel
+            Dim frmChannel As formChannel
             Dim frmPm As formPrivMsg
-            Dim frmPAutoNick As Form1
+            Dim frmMain As Form1
             Dim frmPMNew As formPrivMsg
 
             strPrivMsg = ""
@@ -672,8 +672,8 @@ Public Class cmdLog
 
                 If Mid(sCmd(1), 1, 1) = "#" Then
 
-                    frmChx = frmCh
-                    frmChx.PutUpText("* " & sNickname & " " & strPrivMsg & vbCrLf, Color.Blue)
+                    frmChannel = frmCh
+                    frmChannel.PutUpText("* " & sNickname & " " & strPrivMsg & vbCrLf, Color.Blue)
 
                 Else
 
@@ -684,9 +684,9 @@ Public Class cmdLog
 
             Else
 
-                frmPAutoNick = Me.MdiParent
+                frmMain = Me.MdiParent
 
-                frmPMNew = frmPAutoNick.CreatePrivMsgForm(sCmd(1))
+                frmPMNew = frmMain.CreatePrivMsgForm(sCmd(1))
                 frmPMNew.Show()
 
                 frmPMNew.ParentFrm = Me
@@ -750,11 +750,11 @@ Public Class cmdLog
 
         ElseIf sCmd(0) = "/join" Then
 
-            Dim frmJak As Form = modGlobal.FindFormByText(sCmd(1))
+            Dim frmFound As Form = modGlobal.FindFormByText(sCmd(1))
 
-            If frmJak IsNot Nothing Then
+            If frmFound IsNot Nothing Then
 
-                frmJak.Focus()
+                frmFound.Focus()
 
             Else
 
@@ -765,8 +765,8 @@ Public Class cmdLog
                 Next i
                 strChannel = Trim(strChannel)
 
-                Dim frmChAuto As Form1 = Me.MdiParent
-                Dim frmChNew As formChannel = frmChAuto.CreateChannelForm(sCmd(1))
+                Dim frmMain As Form1 = Me.MdiParent
+                Dim frmChNew As formChannel = frmMain.CreateChannelForm(sCmd(1))
                 frmChNew.ParentFrm = Me
                 frmChNew.Show()
                 frmChNew.sChannel = sCmd(1)
@@ -788,9 +788,9 @@ Public Class cmdLog
 
         ElseIf sCmd(0) = "/kick" Then
 
-            Dim frmChx As Form = modGlobal.FindFormByText(sCmd(1))
+            Dim frmFound As Form = modGlobal.FindFormByText(sCmd(1))
 
-            If frmChx IsNot Nothing Then
+            If frmFound IsNot Nothing Then
 
                 Dim strChannel As String
                 strChannel = ""
@@ -934,10 +934,10 @@ Public Class cmdLog
 
         wsClient.Disconnect()
 
-        Dim frmM As Form1 = Me.MdiParent
+        Dim frmMain As Form1 = Me.MdiParent
 
-        frmM.MainMenu1.MenuItems(1).Enabled = False
-        frmM.MainMenu1.MenuItems(0).Enabled = True
+        frmMain.MenuItemDisconnect.Enabled = False
+        frmMain.MenuItemConnect.Enabled = True
 
         If bIdentEnabled = True Then
             tcpListener.Stop()
@@ -951,9 +951,7 @@ Public Class cmdLog
 
             If frm IsNot Me Then
 
-                Dim sT As String = frm.Text
-
-                If Mid(sT, 1, 1) = "#" Then
+                If Mid(frm.Text, 1, 1) = "#" Then
 
                     Dim frmCh As formChannel = frm
                     If frmCh.ParentFrm Is Me Then
@@ -1040,20 +1038,20 @@ Public Class cmdLog
 
                 Dim sNickFrom As String = GetNickName(sFrom)
 
-                Dim frmX As Form = modGlobal.FindFormByText(sNickFrom)
+                Dim frmFound As Form = modGlobal.FindFormByText(sNickFrom)
 
-                If frmX IsNot Nothing Then
+                If frmFound IsNot Nothing Then
 
-                    Dim X As formPrivMsg = frmX
+                    Dim frmMsg As formPrivMsg = frmFound
 
-                    X.DrawInkXML(sNickFrom, sInkXML)
+                    frmMsg.DrawInkXML(sNickFrom, sInkXML)
 
                 Else
 
-                    Dim i As Form1 = Me.MdiParent
+                    Dim frmMain As Form1 = Me.MdiParent
                     Dim frmPm As formPrivMsg
 
-                    frmPm = i.CreatePrivMsgForm(sNickFrom)
+                    frmPm = frmMain.CreatePrivMsgForm(sNickFrom)
                     frmPm.ParentFrm = Me
                     frmPm.SendToBack()
                     frmPm.DrawInkXML(sNickFrom, sInkXML)
@@ -1065,13 +1063,13 @@ Public Class cmdLog
 
                 Dim sNickFrom As String = GetNickName(sFrom)
 
-                Dim frmX As Form = modGlobal.FindFormByText(sDest)
+                Dim frmFound As Form = modGlobal.FindFormByText(sDest)
 
-                If frmX IsNot Nothing Then
+                If frmFound IsNot Nothing Then
 
-                    Dim X As formChannel = frmX
+                    Dim frmChannel As formChannel = frmFound
 
-                    X.DrawInkXML(sNickFrom, sInkXML)
+                    frmChannel.DrawInkXML(sNickFrom, sInkXML)
 
                 Else
 
@@ -1162,7 +1160,7 @@ Public Class cmdLog
                     networkStream = tcpClient.GetStream()
                     clientData = New [Byte](tcpClient.ReceiveBufferSize) {}
 
-                    networkStream.Read(clientData, 0, CInt(tcpClient.ReceiveBufferSize))
+                    networkStream.Read(clientData, 0, tcpClient.ReceiveBufferSize)
 
                     strClientData = System.Text.Encoding.ASCII.GetString(clientData)
                     portStringLength = 0
