@@ -32,8 +32,8 @@ Public Class Form1
             frmServer.AutoScale = False
 
             'Set before Show: Mono copies the menu, as it is then, into the menu merged with the child's.
-            MainMenu1.MenuItems(0).Enabled = False
-            MainMenu1.MenuItems(1).Enabled = True
+            MenuItemConnect.Enabled = False
+            MenuItemDisconnect.Enabled = True
 
             frmServer.Show()
 
