@@ -276,49 +276,49 @@ Public Class formChannel
         dlg.Color = butColorChooser.BackColor
         If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
             butColorChooser.BackColor = dlg.Color
-            InkPicture1.DefaultDrawingAttributes().Color = dlg.Color
+            InkPicture1.DefaultDrawingAttributes.Color = dlg.Color
         End If
 
     End Sub
 
     Private Sub butRed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRed.Click
         butColorChooser.BackColor = Color.Red
-        InkPicture1.DefaultDrawingAttributes().Color = Color.Red
+        InkPicture1.DefaultDrawingAttributes.Color = Color.Red
     End Sub
 
     Private Sub butOrange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butOrange.Click
         butColorChooser.BackColor = Color.Orange
-        InkPicture1.DefaultDrawingAttributes().Color = Color.Orange
+        InkPicture1.DefaultDrawingAttributes.Color = Color.Orange
     End Sub
 
     Private Sub butYellow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butYellow.Click
         butColorChooser.BackColor = Color.Yellow
-        InkPicture1.DefaultDrawingAttributes().Color = Color.Yellow
+        InkPicture1.DefaultDrawingAttributes.Color = Color.Yellow
     End Sub
 
     Private Sub butGreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butGreen.Click
         butColorChooser.BackColor = Color.Green
-        InkPicture1.DefaultDrawingAttributes().Color = Color.Green
+        InkPicture1.DefaultDrawingAttributes.Color = Color.Green
     End Sub
 
     Private Sub butBlue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butBlue.Click
         butColorChooser.BackColor = Color.Blue
-        InkPicture1.DefaultDrawingAttributes().Color = Color.Blue
+        InkPicture1.DefaultDrawingAttributes.Color = Color.Blue
     End Sub
 
     Private Sub butViolet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butViolet.Click
         butColorChooser.BackColor = Color.Violet
-        InkPicture1.DefaultDrawingAttributes().Color = Color.Violet
+        InkPicture1.DefaultDrawingAttributes.Color = Color.Violet
     End Sub
 
     Private Sub butWhite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butWhite.Click
         butColorChooser.BackColor = Color.White
-        InkPicture1.DefaultDrawingAttributes().Color = Color.White
+        InkPicture1.DefaultDrawingAttributes.Color = Color.White
     End Sub
 
     Private Sub butBlack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butBlack.Click
         butColorChooser.BackColor = Color.Black
-        InkPicture1.DefaultDrawingAttributes().Color = Color.Black
+        InkPicture1.DefaultDrawingAttributes.Color = Color.Black
     End Sub
 
     ''' <summary>
@@ -326,9 +326,7 @@ Public Class formChannel
     ''' which replaces whatever the user had copied there.
     ''' </summary>
     Private Sub butSendInk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSendInk.Click
-        Dim TempInk As String
-        TempInk = InkToXML()
-        ParentFrm.SendInkXML(Me.sChannel, TempInk)
+        ParentFrm.SendInkXML(Me.sChannel, InkToXML())
 
         'put it up here
         ' Draw it
@@ -436,9 +434,7 @@ Public Class formChannel
         ' Despite the name, the result is Base64 ink serialized format, not XML. DrawInkXML
         ' expects the same format.
         Dim buffer() As Byte = InkPicture1.Ink.Save(Microsoft.Ink.PersistenceFormat.Base64InkSerializedFormat)
-        Dim TempInk As String
-        TempInk = UTF8enc.GetString(buffer)
-        Return TempInk
+        Return UTF8enc.GetString(buffer)
     End Function
 
     Private Sub listNicks_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles listNicks.Resize

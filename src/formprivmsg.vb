@@ -219,9 +219,7 @@ Public Class formPrivMsg
     Private Sub butSendInk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSendInk.Click
         'Send the ink to the channel, and copy it to the chat window
 
-        Dim theXML As String = InkToXML()
-
-        ParentFrm.SendInkXML(Me.Text, theXML)
+        ParentFrm.SendInkXML(Me.Text, InkToXML())
 
         'Copy the ink into the textbox
         InkPicture1.Ink.ClipboardCopy(Microsoft.Ink.InkClipboardFormats.Bitmap, Microsoft.Ink.InkClipboardModes.Copy)
@@ -274,10 +272,10 @@ Public Class formPrivMsg
             ' line instead of drawing.
             receivedInk.Load(myEncode.GetBytes(sXML))
 
-            Dim ink As New MethodInvoker(AddressOf DrawTheInk)
+            Dim myDelegate As New MethodInvoker(AddressOf DrawTheInk)
             ' Invoke blocks until DrawTheInk has finished. Exceptions thrown there land in the
             ' Catch below as well.
-            Me.Invoke(ink)  'Do it on the Gui thread
+            Me.Invoke(myDelegate)  'Do it on the Gui thread
 
         Catch ex As Exception
             PutUpText("<" & sFrom & " tried to ink a message, but it was corrupted.>", Color.Red)
@@ -392,7 +390,7 @@ Public Class formPrivMsg
 
     Private Sub TrackBarInkWidth_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBarInkWidth.ValueChanged
         ' The track bar runs 1 to 200. Its designer default of 50 matches the width set in Load.
-        InkPicture1.DefaultDrawingAttributes.Width = CSng(TrackBarInkWidth.Value)
+        InkPicture1.DefaultDrawingAttributes.Width = TrackBarInkWidth.Value
     End Sub
 
 
