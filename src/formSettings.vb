@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports System.IO
-Imports Microsoft.Ink
 
 Public Class formSettings
     Inherits System.Windows.Forms.Form
@@ -25,7 +24,7 @@ Public Class formSettings
         If File.Exists(sFilename) Then
 
             Dim sr As StreamReader
-            sr = File.OpenText(CurDir() & "\cset.kjm")
+            sr = File.OpenText(sFilename)
             If Not sr Is Nothing Then
                 ' The read order must match the write order in SaveSettings, or every field
                 ' shifts.
@@ -35,17 +34,17 @@ Public Class formSettings
                 txtPort.Text = sr.ReadLine()
                 txtPersonal.Text = sr.ReadLine()
                 Try
-                    Dim sTempPatch As String
-                    sTempPatch = sr.ReadLine()
+                    Dim sIdent As String
+                    sIdent = sr.ReadLine()
                     ' A file with only five lines makes ReadLine return Nothing, so Equals throws
                     ' and the catch turns ident on.
-                    If sTempPatch.Equals("1") Then
-                        CheckBoxIdent.Checked() = True
+                    If sIdent.Equals("1") Then
+                        CheckBoxIdent.Checked = True
                     Else
-                        CheckBoxIdent.Checked() = False
+                        CheckBoxIdent.Checked = False
                     End If
                 Catch ex As Exception
-                    CheckBoxIdent.Checked() = True
+                    CheckBoxIdent.Checked = True
                 End Try
 
                 sr.Close()
