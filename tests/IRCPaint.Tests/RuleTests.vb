@@ -2,7 +2,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports IRCPaint
 
-''' <summary>The rules, branches and error paths that the jobs rest on.</summary>
+''' <summary>The rules, branches and error paths that those tasks rest on.</summary>
 Public Class ConnectionRuleTests
 
     <Fact>

@@ -1,8 +1,8 @@
 Imports System.Net.Sockets
 Imports IRCPaint
 
-''' <summary>One test a job of ../shared/JOBS.md, through the program as it joins its windows.</summary>
-Public Class JobTests
+''' <summary>One test for each task the program offers its user, run through the program as it joins its windows.</summary>
+Public Class TaskTests
 
     <Fact>
     Public Sub Start_ShowsMdiMainWindowWithConnectOnly()
